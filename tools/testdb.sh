@@ -9,4 +9,4 @@ pg_ctlcluster 15 main status >/dev/null || pg_ctlcluster 15 main start
   as_postgres -c "CREATE ROLE testdb LOGIN PASSWORD 'testdb'"
 [ -n "$(as_postgres -c "SELECT 1 FROM pg_database WHERE datname = 'TestDB'")" ] ||
   as_postgres -c 'CREATE DATABASE "TestDB" OWNER testdb'
-{ echo 'SET ROLE testdb;'; cat "$root/src/App_Data/TestDB.sql"; } | as_postgres -d TestDB
+{ echo 'SET ROLE testdb; SET client_min_messages = warning;'; cat "$root/src/App_Data/TestDB.sql"; } | as_postgres -d TestDB
