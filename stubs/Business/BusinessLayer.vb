@@ -92,6 +92,13 @@ Namespace Business
             End Get
         End Property
 
+        ''' <summary>All the rows, for the bound web controls that list them.</summary>
+        Friend ReadOnly Property CurrentDataTable() As DataTable
+            Get
+                Return _CurrentDataTable
+            End Get
+        End Property
+
         ''' <summary>Appends a new row, makes it the current row and raises SetDefaultValues.</summary>
         Public Sub Add()
             _CurrentDataTable.Rows.Add(_CurrentDataTable.NewRow())
