@@ -23,25 +23,34 @@ Public Class DefaultPageTests
         Assert.Contains("name=""Button1""", lcPage)
     End Sub
 
-    <Fact> _
-    Public Sub APostbackKeepsTheChoiceOfEachList()
+    ' With 300 more rows of Table01, the lists' view state makes the post larger than nginx keeps in
+    ' memory, so that nginx writes it to a file first.
+    <Theory> _
+    <InlineData(0)> _
+    <InlineData(300)> _
+    Public Sub APostbackKeepsTheChoiceOfEachList(ByVal MoreRows As Integer)
+        Execute("INSERT INTO M01.Table01 SELECT g, 'row ' || g, false FROM generate_series(@p0, @p1) g", 53, 52 + MoreRows)
         Dim loClient As New HttpClient()
-        Dim lcPage As String = loClient.GetStringAsync(_Host.PageAddress).Result
+        Dim loForm As Dictionary(Of String, String) = PostbackForm(loClient.GetStringAsync(_Host.PageAddress).Result)
+
+        Dim loResponse As HttpResponseMessage = loClient.PostAsync(_Host.PageAddress, New FormUrlEncodedContent(loForm)).Result
+        Dim lcPage As String = loResponse.Content.ReadAsStringAsync().Result
+
+        Assert.Equal({"52", "51", "52"}, {"DropDownList2", "DropDownList3", "DropDownList4"}.Select(
+                     Function(lcList) Options(lcPage, lcList).Single(Function(m) m.Groups("selected").Success).Groups("value").Value))
+    End Sub
+
+    Private Shared Function PostbackForm(ByVal Page As String) As Dictionary(Of String, String)
         Dim loForm As New Dictionary(Of String, String)
-        For Each loHidden As Match In Regex.Matches(lcPage, "<input type=""hidden"" name=""(?<name>[^""]+)"" id=""[^""]*"" value=""(?<value>[^""]*)""")
+        For Each loHidden As Match In Regex.Matches(Page, "<input type=""hidden"" name=""(?<name>[^""]+)"" id=""[^""]*"" value=""(?<value>[^""]*)""")
             loForm(loHidden.Groups("name").Value) = loHidden.Groups("value").Value
         Next
         loForm("DropDownList2") = "52"
         loForm("DropDownList3") = "51"
         loForm("DropDownList4") = "52"
         loForm("Button1") = "Button"
-
-        Dim loResponse As HttpResponseMessage = loClient.PostAsync(_Host.PageAddress, New FormUrlEncodedContent(loForm)).Result
-        lcPage = loResponse.Content.ReadAsStringAsync().Result
-
-        Assert.Equal({"52", "51", "52"}, {"DropDownList2", "DropDownList3", "DropDownList4"}.Select(
-                     Function(lcList) Options(lcPage, lcList).Single(Function(m) m.Groups("selected").Success).Groups("value").Value))
-    End Sub
+        Return loForm
+    End Function
 
     Private Shared Function Options(ByVal Page As String, ByVal List As String) As IEnumerable(Of Match)
         Dim lcSelect As String = Regex.Match(Page, "<select name=""" & List & """.*?</select>", RegexOptions.Singleline).Value

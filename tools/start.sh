@@ -8,6 +8,8 @@ fastcgi_port=${FASTCGI_PORT:-$((port + 1))}
 "$root/tools/testdb.sh"
 dotnet build "$root/src" -nologo -v q
 run=$(mktemp -d)
+# nginx's worker (nobody, when nginx starts as root) keeps large request bodies under it.
+chmod go+x "$run"
 sed -e "s|@RUN@|$run|g" -e "s|@PORT@|$port|g" -e "s|@FASTCGI_PORT@|$fastcgi_port|g" -e "s|@ROOT@|$root/src|g" \
   "$root/tools/nginx.conf" > "$run/nginx.conf"
 fastcgi-mono-server4 /applications=/:"$root/src/" /socket=tcp:127.0.0.1:"$fastcgi_port" &
