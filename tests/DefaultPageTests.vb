@@ -40,6 +40,17 @@ Public Class DefaultPageTests
                      Function(lcList) Options(lcPage, lcList).Single(Function(m) m.Groups("selected").Success).Groups("value").Value))
     End Sub
 
+    <Fact> _
+    Public Sub APostbackWhoseSessionIsGoneStartsThePageAnew()
+        Dim loForm As Dictionary(Of String, String) = PostbackForm(New HttpClient().GetStringAsync(_Host.PageAddress).Result)
+
+        ' Another client has no session, as when the session has ended or the host restarted.
+        Dim loResponse As HttpResponseMessage = New HttpClient().PostAsync(_Host.PageAddress, New FormUrlEncodedContent(loForm)).Result
+
+        Assert.Equal(Net.HttpStatusCode.OK, loResponse.StatusCode)
+        Assert.Equal(2, Options(loResponse.Content.ReadAsStringAsync().Result, "DropDownList2").Count())
+    End Sub
+
     Private Shared Function PostbackForm(ByVal Page As String) As Dictionary(Of String, String)
         Dim loForm As New Dictionary(Of String, String)
         For Each loHidden As Match In Regex.Matches(Page, "<input type=""hidden"" name=""(?<name>[^""]+)"" id=""[^""]*"" value=""(?<value>[^""]*)""")

@@ -20,6 +20,9 @@ Namespace UI.Web
                     Dim lcKey As String = loProperty.DeclaringType.FullName & "." & loProperty.Name
                     Dim loBusinessObject As Business.BusinessLayer = TryCast(Me.Session(lcKey), Business.BusinessLayer)
                     If loBusinessObject Is Nothing Then
+                        ' A postback goes on with the records of the session's first request: when the
+                        ' session has lost them (it ended, or the host restarted), the page starts anew.
+                        If Me.IsPostBack Then Me.Response.Redirect(Me.Request.RawUrl)
                         loBusinessObject = DirectCast(Activator.CreateInstance(loProperty.PropertyType), Business.BusinessLayer)
                         Me.Session(lcKey) = loBusinessObject
                     End If
