@@ -14,12 +14,9 @@ Public Class HostFixture
     Private ReadOnly _Host As Process
 
     Public Sub New()
-        Dim lcRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
-        Dim loStart As New ProcessStartInfo("bash", Path.Combine(lcRoot, "tools", "start.sh")) With {.UseShellExecute = False}
-        loStart.EnvironmentVariables("PORT") = FreePort().ToString()
-        loStart.EnvironmentVariables("FASTCGI_PORT") = FreePort().ToString()
-        PageAddress = "http://127.0.0.1:" & loStart.EnvironmentVariables("PORT") & "/_Default.aspx"
-        _Host = Process.Start(loStart)
+        Dim lnPort As Integer = FreePort()
+        PageAddress = "http://127.0.0.1:" & lnPort & "/_Default.aspx"
+        _Host = Start(lnPort)
         ' The first request compiles the page, so the host may take a while to answer.
         Dim ldUntil As DateTime = DateTime.Now.AddMinutes(3)
         Do
@@ -34,6 +31,15 @@ Public Class HostFixture
         Loop
     End Sub
 
+    ''' <summary>Runs the start command with nginx on the port given.</summary>
+    Public Shared Function Start(ByVal Port As Integer) As Process
+        Dim lcRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+        Dim loStart As New ProcessStartInfo("bash", Path.Combine(lcRoot, "tools", "start.sh")) With {.UseShellExecute = False}
+        loStart.EnvironmentVariables("PORT") = Port.ToString()
+        loStart.EnvironmentVariables("FASTCGI_PORT") = FreePort().ToString()
+        Return Process.Start(loStart)
+    End Function
+
     Private Shared Function FreePort() As Integer
         Dim loListener As New TcpListener(IPAddress.Loopback, 0)
         loListener.Start()
@@ -42,9 +48,13 @@ Public Class HostFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        [Stop](_Host)
+    End Sub
+
+    Public Shared Sub [Stop](ByVal Host As Process)
         ' SIGTERM lets the start command stop both of its servers.
-        Process.Start("kill", "-TERM " & _Host.Id).WaitForExit()
-        _Host.WaitForExit(30000)
+        If Not Host.HasExited Then Process.Start("kill", "-TERM " & Host.Id).WaitForExit()
+        Host.WaitForExit(30000)
     End Sub
 
 End Class

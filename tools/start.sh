@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Starts PostgreSQL with TestDB, builds, and serves src/ on 127.0.0.1:$PORT (default 8080) through
-# fastcgi-mono-server4 (on $FASTCGI_PORT, default PORT+1) behind nginx. Ctrl-C stops both servers.
+# fastcgi-mono-server4 (on $FASTCGI_PORT, default PORT+1) behind nginx. Ctrl-C stops both servers,
+# and so does the end of either of them.
 set -euo pipefail
 root=$(cd "$(dirname "$0")/.." && pwd)
 port=${PORT:-8080}
@@ -19,4 +20,4 @@ web=$!
 trap 'kill $fastcgi $web 2>/dev/null; wait; rm -rf "$run"' EXIT
 trap 'exit 0' INT TERM
 echo "Serving http://127.0.0.1:$port/_Default.aspx"
-wait
+wait -n
