@@ -660,10 +660,10 @@ Partial Public Class cTable03
 		_PropertyDescriptors = New PropertyDescriptorDictionary(9)
 		' Keys must match the property names exactly, because the descriptors are looked up by
 		' field name.
-		_PropertyDescriptors.Add("t03ID", CType(New Field_t03ID_Descriptor(), FieldPropertyDescriptor))
-		_PropertyDescriptors.Add("t01ID", CType(New Field_t01ID_Descriptor(), FieldPropertyDescriptor))
-		_PropertyDescriptors.Add("t03Col1", CType(New Field_t03Col1_Descriptor(), FieldPropertyDescriptor))
-		_PropertyDescriptors.Add("t03Col02", CType(New Field_t03Col02_Descriptor(), FieldPropertyDescriptor))
+		_PropertyDescriptors.Add("t03ID", New Field_t03ID_Descriptor())
+		_PropertyDescriptors.Add("t01ID", New Field_t01ID_Descriptor())
+		_PropertyDescriptors.Add("t03Col1", New Field_t03Col1_Descriptor())
+		_PropertyDescriptors.Add("t03Col02", New Field_t03Col02_Descriptor())
 
 		'All Fields List
 		_AllFieldsList = New List(Of String)(4)
