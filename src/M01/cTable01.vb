@@ -396,11 +396,10 @@ Public Class cTable01
 
   ''' <summary>
   ''' Shadows hides every base AddBrokenRule overload by name. The string overload below is
-  ''' redeclared so it stays callable. The enum value is widened to [Enum] to reach the base
-  ''' overload.
+  ''' redeclared so it stays callable.
   ''' </summary>
   Protected Shadows Sub AddBrokenRule(ByVal Field As cTable01FieldNames, ByVal ErrorMessage As String)
-    MyBase.AddBrokenRule(CType(Field, [Enum]), ErrorMessage)
+    MyBase.AddBrokenRule(Field, ErrorMessage)
   End Sub
   
   Protected Shadows Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
@@ -412,7 +411,7 @@ Public Class cTable01
   ''' Shadows hides all base overloads with this name.
   ''' </summary>
   Protected Shadows Sub AddBrokenRuleByKey(ByVal Field As cTable01FieldNames, ByVal ErrorMessageKey As String)
-    MyBase.AddBrokenRuleByKey(CType(Field, [Enum]), ErrorMessageKey)
+    MyBase.AddBrokenRuleByKey(Field, ErrorMessageKey)
   End Sub
   
   Protected Shadows Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)

@@ -131,9 +131,7 @@ Partial Public Class cTable03
 	'*************************************************************
 
 	Protected Overloads Sub AddBrokenRule(ByVal Field As cTable03FieldNames, ByVal ErrorMessage As String)
-		' The enum is boxed as System.Enum to reach the base overload. It must be a
-		' cTable03FieldNames value so the base can map it back to a field.
-		MyBase.AddBrokenRule(CType(Field, System.Enum), ErrorMessage)
+		MyBase.AddBrokenRule(Field, ErrorMessage)
 	End Sub
 
 	Protected Overloads Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
@@ -141,7 +139,7 @@ Partial Public Class cTable03
 	End Sub
 
 	Protected Overloads Sub AddBrokenRuleByKey(ByVal Field As cTable03FieldNames, ByVal ErrorMessageKey As String)
-		MyBase.AddBrokenRuleByKey(CType(Field, System.Enum), ErrorMessageKey)
+		MyBase.AddBrokenRuleByKey(Field, ErrorMessageKey)
 	End Sub
 
 	Protected Overloads Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)
