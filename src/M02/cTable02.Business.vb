@@ -285,7 +285,7 @@ Namespace M02
                 Ont02Col1Changing(Me, e)
                 ' A Changing handler may swap the string. The swapped value is the one compared
                 ' with the row and stored.
-                Value = CType(e.FieldValue, [String])
+                Value = CType(e.FieldValue, String)
                 If Not CurrentRowPriorToChanged.Item("t02Col1").Equals(Value) Then RaiseEventAfterProcessing = True
                 CurrentRowPriorToChanged.Item("t02Col1") = Value
                 If RaiseEventAfterProcessing Then
@@ -313,7 +313,7 @@ Namespace M02
                 Dim RaiseEventAfterProcessing As Boolean = False
                 Dim CurrentRowPriorToChanged As DataRow = Me.CurrentRow
                 Ont02Col2Changing(Me, e)
-                Value = CType(e.FieldValue, [Boolean])
+                Value = CType(e.FieldValue, Boolean)
                 If Not CurrentRowPriorToChanged.Item("t02Col2").Equals(Value) Then RaiseEventAfterProcessing = True
                 CurrentRowPriorToChanged.Item("t02Col2") = Value
                 If RaiseEventAfterProcessing Then
@@ -832,7 +832,7 @@ Namespace M02
 
             Public Overrides Sub SetValue(ByVal component As Object, ByVal Value As Object)
                 ' A Nothing value passes through unchanged as a Nothing string.
-                CType(component, cTable02).t02Col1 = CType(Value, [String])
+                CType(component, cTable02).t02Col1 = CType(Value, String)
             End Sub
 
             Public Overrides ReadOnly Property PropertyType() As Type
@@ -862,7 +862,7 @@ Namespace M02
 
             Public Overrides Sub SetValue(ByVal component As Object, ByVal Value As Object)
                 ' CType turns Nothing into False before the property setter runs.
-                CType(component, cTable02).t02Col2 = CType(Value, [Boolean])
+                CType(component, cTable02).t02Col2 = CType(Value, Boolean)
             End Sub
 
             Public Overrides ReadOnly Property PropertyType() As Type
