@@ -667,10 +667,8 @@ Namespace M02
         ''' AllFieldNames and CreateTableSchema exactly, or lookups by field name will miss.
         ''' </summary>
         Shared Sub New()
-            Dim p(0) As String
-            p(0) = "t02ID"
             ' The primary key is the single column t02ID.
-            _PrimaryKeyFields = p
+            _PrimaryKeyFields = New String() {"t02ID"}
 
             ' The capacity is only an initial size hint. Four descriptors are added, one for each
             ' column.
