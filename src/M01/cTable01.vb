@@ -619,9 +619,9 @@ Public Class cTable01
     _FieldLengths.Add("t01Col2", 1)
     
     _FieldNativeDbTypes = New Dictionary(Of String, Integer)(3)
-    _FieldNativeDbTypes.Add("t01ID", 8)
-    _FieldNativeDbTypes.Add("t01Col1", 12)
-    _FieldNativeDbTypes.Add("t01Col2", 2)
+    _FieldNativeDbTypes.Add("t01ID", SqlDbType.Int)
+    _FieldNativeDbTypes.Add("t01Col1", SqlDbType.NVarChar)
+    _FieldNativeDbTypes.Add("t01Col2", SqlDbType.Bit)
     
     ' No entries are added, so lookups by field name find no permission key.
     _FieldPermissionKeys = New Dictionary(Of String, String)(3)

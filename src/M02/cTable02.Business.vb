@@ -708,10 +708,10 @@ Namespace M02
             _FieldLengths.Add("t02Col2", 1)
 
             _FieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Integer)(4)
-            _FieldNativeDbTypes.Add("t02ID", 8)
-            _FieldNativeDbTypes.Add("t01ID", 8)
-            _FieldNativeDbTypes.Add("t02Col1", 12)
-            _FieldNativeDbTypes.Add("t02Col2", 2)
+            _FieldNativeDbTypes.Add("t02ID", System.Data.SqlDbType.Int)
+            _FieldNativeDbTypes.Add("t01ID", System.Data.SqlDbType.Int)
+            _FieldNativeDbTypes.Add("t02Col1", System.Data.SqlDbType.NVarChar)
+            _FieldNativeDbTypes.Add("t02Col2", System.Data.SqlDbType.Bit)
 
             ' This dictionary starts empty, and nothing in this class adds entries to it.
             _FieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(4)

@@ -700,10 +700,10 @@ Partial Public Class cTable03
 		_FieldNativeDbTypes = New Dictionary(Of String, Integer)(4)
 		' These codes are keyed by the same field names. Keep the entries in step with
 		' _FieldDbTypes when a column is added or retyped.
-		_FieldNativeDbTypes.Add("t03ID", 8)
-		_FieldNativeDbTypes.Add("t01ID", 8)
-		_FieldNativeDbTypes.Add("t03Col1", 12)
-		_FieldNativeDbTypes.Add("t03Col02", 2)
+		_FieldNativeDbTypes.Add("t03ID", System.Data.SqlDbType.Int)
+		_FieldNativeDbTypes.Add("t01ID", System.Data.SqlDbType.Int)
+		_FieldNativeDbTypes.Add("t03Col1", System.Data.SqlDbType.NVarChar)
+		_FieldNativeDbTypes.Add("t03Col02", System.Data.SqlDbType.Bit)
 
 		'Permission Keys Dictionary
 		_FieldPermissionKeys = New Dictionary(Of String, String)(4)

@@ -500,10 +500,10 @@ Namespace M04
 			_FieldLengths.Add("t04Col1", 50)
 			_FieldLengths.Add("t04Col2", 1)
 			_FieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Integer)(4)
-			_FieldNativeDbTypes.Add("t04ID", 8)
-			_FieldNativeDbTypes.Add("t01ID", 8)
-			_FieldNativeDbTypes.Add("t04Col1", 12)
-			_FieldNativeDbTypes.Add("t04Col2", 2)
+			_FieldNativeDbTypes.Add("t04ID", System.Data.SqlDbType.Int)
+			_FieldNativeDbTypes.Add("t01ID", System.Data.SqlDbType.Int)
+			_FieldNativeDbTypes.Add("t04Col1", System.Data.SqlDbType.NVarChar)
+			_FieldNativeDbTypes.Add("t04Col2", System.Data.SqlDbType.Bit)
 			_FieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(4)
 		End Sub
 		Private Class Field_t04ID_Descriptor
