@@ -33,7 +33,7 @@ Public Class ApplicationBasePageTests
     Private Shared Function RunInApplicationDomain(ByVal Check As CrossAppDomainDelegate) As Object
         Dim loDomain As AppDomain = AppDomain.CreateDomain("WebApplication1", Nothing, AppDomain.CurrentDomain.SetupInformation)
         Try
-            loDomain.SetData(".appPath", Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src")) & "/")
+            loDomain.SetData(".appPath", Path.Combine(HostFixture.ProjectRoot, "src") & "/")
             loDomain.SetData(".appVPath", "/")
             loDomain.SetData(".:!MonoAspNetHostedApp!:.", "yes")
             loDomain.DoCallBack(Check)

@@ -10,6 +10,9 @@ Imports System.Net.Sockets
 Public Class HostFixture
     Implements IDisposable
 
+    ''' <summary>The project's root folder, above the tests' build output.</summary>
+    Public Shared ReadOnly ProjectRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+
     Public ReadOnly PageAddress As String
     Private ReadOnly _Host As Process
 
@@ -33,8 +36,7 @@ Public Class HostFixture
 
     ''' <summary>Runs the start command with nginx on the port given.</summary>
     Public Shared Function Start(ByVal Port As Integer) As Process
-        Dim lcRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
-        Dim loStart As New ProcessStartInfo("bash", Path.Combine(lcRoot, "tools", "start.sh")) With {.UseShellExecute = False}
+        Dim loStart As New ProcessStartInfo("bash", Path.Combine(ProjectRoot, "tools", "start.sh")) With {.UseShellExecute = False}
         loStart.EnvironmentVariables("PORT") = Port.ToString()
         loStart.EnvironmentVariables("FASTCGI_PORT") = FreePort().ToString()
         Return Process.Start(loStart)
